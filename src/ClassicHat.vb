@@ -538,6 +538,7 @@ Public Class ClassicHat
         Else
             Show = ShowResult.CANCEL
         End If
+        dlg.Dispose()
         ' The value returned from this method will return to the calling
         '   application the following values:
         '   ShowResult.OK - ok

@@ -78,9 +78,6 @@ Public Class CompareForm
         varSelector.AddRole(role2)
         '}REFERENCE_STATEMENT_END
 
-        ' remember to close the accessor
-        data.Accessor.Close()
-
         ' populate the dialog with the options (just a bool in this case)
         chkAllStats.Checked = _taskModel.AllStats
 
@@ -117,6 +114,13 @@ Public Class CompareForm
 
     End Sub
 
+    ' The accessor stays open while the dialog is up, because the restore step above and
+    ' AreVarsSameType look columns up through it.
+    Private Sub CompareForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        ' remember to close the accessor
+        _consumer.ActiveData.Accessor.Close()
+    End Sub
+
 
     Private Function GetVarParms(ByVal colInfo As ISASTaskDataColumn) As SAS.EG.Controls.SASVariableSelector.AddVariableParams
         Dim varParms As New SAS.EG.Controls.SASVariableSelector.AddVariableParams
@@ -125,7 +129,7 @@ Public Class CompareForm
         varParms.Name = colInfo.Name
         varParms.Label = colInfo.Label
         varParms.Format = colInfo.Format
-        varParms.Informat = colInfo.Format
+        varParms.Informat = colInfo.Informat
         varParms.MaxLength = colInfo.Length
         ' Any group other than numeric is shown as a character column.
         If (colInfo.Group = VariableGroup.VariableGroupNumeric) Then

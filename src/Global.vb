@@ -52,10 +52,12 @@ Public Class [Global]
         ' be included for the resource to be properly identified. Otherwise, GetType([Global])
         ' would have to be changed to GetType(ClassicHat) or whatever the name of your class is.
         '
-        Dim mi As New Icon(GetType([Global]), iconname)
-        ' This constructor picks the image in the icon closest to the requested size.
-        Dim mi1 As New Icon(mi, sz.Width, sz.Height)
-        Return Bitmap.FromHicon(mi1.Handle)
+        Using mi As New Icon(GetType([Global]), iconname)
+            ' This constructor picks the image in the icon closest to the requested size.
+            Using mi1 As New Icon(mi, sz.Width, sz.Height)
+                Return Bitmap.FromHicon(mi1.Handle)
+            End Using
+        End Using
     End Function
 
 #End Region

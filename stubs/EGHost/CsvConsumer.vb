@@ -24,6 +24,7 @@ Public Class CsvData
 
     Private ReadOnly _member As String
     Private ReadOnly _columns As New List(Of CsvColumn)
+    Private _open As Boolean
 
     Public Sub New(ByVal path As String)
         _member = IO.Path.GetFileNameWithoutExtension(path).ToUpperInvariant()
@@ -59,7 +60,10 @@ Public Class CsvData
         End Get
     End Property
 
-    ''' <summary>The whole file is read when the data is made, so the accessor is this object.</summary>
+    ''' <summary>
+    ''' The whole file is read when the data is made, so the accessor is this object. As the host's
+    ''' accessor, it answers column lookups only between Open and Close.
+    ''' </summary>
     Public ReadOnly Property Accessor() As ISASTaskDataAccessor Implements ISASTaskData.Accessor
         Get
             Return Me
@@ -67,23 +71,30 @@ Public Class CsvData
     End Property
 
     Public Sub Open() Implements ISASTaskDataAccessor.Open
+        _open = True
     End Sub
 
     Public Sub Close() Implements ISASTaskDataAccessor.Close
+        _open = False
     End Sub
+
+    Private Function Columns() As List(Of CsvColumn)
+        If Not _open Then Throw New InvalidOperationException("The accessor is closed.")
+        Return _columns
+    End Function
 
     Public ReadOnly Property ColumnCount() As Integer Implements ISASTaskDataAccessor.ColumnCount
         Get
-            Return _columns.Count
+            Return Columns().Count
         End Get
     End Property
 
     Public Function ColumnInfoByIndex(ByVal index As Integer) As ISASTaskDataColumn Implements ISASTaskDataAccessor.ColumnInfoByIndex
-        Return _columns(index)
+        Return Columns()(index)
     End Function
 
     Public Function ColumnInfoByName(ByVal name As String) As ISASTaskDataColumn Implements ISASTaskDataAccessor.ColumnInfoByName
-        Return _columns.Find(Function(c) c.Name = name)
+        Return Columns().Find(Function(c) c.Name = name)
     End Function
 End Class
 
@@ -113,6 +124,12 @@ Public Class CsvColumn
     End Property
 
     Public ReadOnly Property Format() As String Implements ISASTaskDataColumn.Format
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public ReadOnly Property Informat() As String Implements ISASTaskDataColumn.Informat
         Get
             Return ""
         End Get

@@ -340,15 +340,16 @@ Public Class Compare
     ''' </summary>
     Function Show(ByVal Owner As IWin32Window) As SAS.EG.AddIns.ShowResult Implements SAS.EG.AddIns.ISASTask.Show
         ' Do whatever is necessary to display the task UI.
-        Dim f As New CompareForm
-        f.Consumer = _consumer
-        f.TaskModel = Me
+        Using f As New CompareForm
+            f.Consumer = _consumer
+            f.TaskModel = Me
 
-        If f.ShowDialog(Owner) = DialogResult.OK Then
-            Return SAS.EG.AddIns.ShowResult.showResultOK
-        Else
-            Return SAS.EG.AddIns.ShowResult.showResultCanceled
-        End If
+            If f.ShowDialog(Owner) = DialogResult.OK Then
+                Return SAS.EG.AddIns.ShowResult.showResultOK
+            Else
+                Return SAS.EG.AddIns.ShowResult.showResultCanceled
+            End If
+        End Using
     End Function
 
     Sub Terminate() Implements SAS.EG.AddIns.ISASTask.Terminate
