@@ -237,7 +237,7 @@ Public Class CompareForm
 
     End Sub
 
-    Private Sub btnVerboseOutput_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkVerboseOutput.CheckedChanged
+    Private Sub chkVerboseOutput_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkVerboseOutput.CheckedChanged
         _taskModel.BriefSummary = Not chkVerboseOutput.Checked
     End Sub
 
