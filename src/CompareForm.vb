@@ -28,11 +28,11 @@ Public Class CompareForm
     End Property
 
     'REFERENCE_STATEMENT_START{
-    Dim refRole As String = "Reference column"
     ''' <summary>
     ''' These strings serve both as the selector's role keys and as the values matched against
     ''' RoleName in the event handlers, so they must stay identical everywhere.
     ''' </summary>
+    Dim refRole As String = "Reference column"
     Dim withRole As String = "Compare with"
 
     Private Sub CompareForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
